@@ -1,0 +1,36 @@
+Imports System.Globalization
+Imports System.Resources
+Imports SellaVia.Telerik.WinForms.LanguageSelector.My.Resources
+
+Public Class Common
+
+    ''' <summary>
+    ''' Functias care returneaza poza corespunzatoare codului de tara
+    ''' </summary>
+    Public Shared Function GetImage(_Country As String) As Image
+        If Not String.IsNullOrEmpty(_Country.ToUpper) Then
+            Return My.Resources.ResourceManager.GetObject(_Country)
+        Else
+            Return My.Resources.ResourceManager.GetObject("_unknown")
+        End If
+    End Function
+
+    ''' <summary>
+    ''' Functia care returneaza numele de tara
+    ''' </summary>
+    Public Shared Function GetCountryNameEnglish(_Country As String) As String
+        If Not String.IsNullOrEmpty(_Country.ToUpper) Then
+            ' An unrecognised culture code throws CultureNotFoundException.
+            Dim i As New CultureInfo(_Country)
+            Dim _tmp As String = i.EnglishName
+            ' Takes the text after the last "(", so "English (United States)" gives "United
+            ' States". With no "(", as in "German", the whole name is returned.
+            Dim _strCtry As String = _tmp.Substring(_tmp.LastIndexOf("(") + 1).Replace(")", "").Trim
+            i = Nothing
+            Return _strCtry
+        Else
+            Return String.Empty
+        End If
+    End Function
+
+End Class
