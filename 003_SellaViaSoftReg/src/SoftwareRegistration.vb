@@ -67,6 +67,12 @@ Public Class SoftwareRegistration
         End If
     End Sub
 
+    Public Sub New(ByVal programID As String, ByVal generalKey As String)
+        Me.New()
+        Me.ProgramID = programID
+        Me.GeneralKey = generalKey
+    End Sub
+
     ''' <summary>
     ''' 0000-0000-000p
     ''' </summary>
