@@ -363,7 +363,7 @@ Public Class cGlobal
     Public Shared IsBeta As Boolean
 
     Public Shared Version As String = Application.ProductVersion.ToString
-    Private Shared _IP_AdressDalnonoWebsite As String = "203.0.113.10"
+    Private Shared _IP_AdressDalnonoWebsite As String = My.Settings.IP_AdressDalnonoWebsite
 
 #Region " Variables BackgroundUpdater "
 
@@ -420,8 +420,8 @@ Public Class cGlobal
     ''' <remarks></remarks>
     Public Shared RegGeneralKey As String = "REG_GENERAL_KEY_PLACEHOLDER"
 
-    Private Shared Hash_x86 As String = "4A4881A9342D44CD849DA9991E7EB1E5"
-    Private Shared Hash_x64 As String = "4A4881A9342D44CD849DA9991E7EB1E5"
+    Private Shared Hash_x86 As String = "D677637DEB1A4369D0BD3D80FB3EB0E2"
+    Private Shared Hash_x64 As String = "13D070DA1252CFC0436333B1A511949A"
 
     ''' <summary>
     ''' Defines if the used xl workbook is x64 or x86

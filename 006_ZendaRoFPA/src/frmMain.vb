@@ -91,7 +91,7 @@ Public Class frmMain
         ' Only raised here when not on a terminal server.
         If cGlobal.IsRunningOnCitrixOrTS = False Then OnInitializationFinalised()
 
-        Me.Text = String.Format("{0} {1} -  {2}", My.Resources.frmMain_MainTitel, Application.ProductVersion, cGlobal.EnvironmentRuntime)
+        Me.Text = String.Format("{0} {1} -  {2}", My.Resources.frmMain_MainTitel, Application.ProductVersion, cGlobal.RuntimeEnvironment)
         With ToolStripStatusLabel
             .Image = My.Resources.Information
             .Text = My.Resources.StatusMsg_PleaseClickTheStartButton

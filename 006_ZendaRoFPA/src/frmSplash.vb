@@ -129,7 +129,7 @@ Partial Public Class frmSplash
 
         With lblRuntimeEnvironment
             .Visible = _ShowEnvironmentStatus
-            .Text = cGlobal.EnvironmentRuntime.ToString
+            .Text = cGlobal.RuntimeEnvironment.ToString
 
         End With
 
@@ -578,7 +578,7 @@ Partial Public Class frmSplash
 
                     If AppPath.Contains("-") Then
 
-                        Dim LangId As String = AppPath.Substring(AppPath.LastIndexOf("\") + 1)
+                        Dim LangId As String = IO.Path.GetFileName(AppPath)
 
                         ' Only the last path segment is compared with the listed names, exactly
                         ' and case-sensitively; the hyphen test above only pre-filters. A matching
