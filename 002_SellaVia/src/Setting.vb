@@ -1,7 +1,6 @@
 Option Explicit On
 
 Imports System.IO
-Imports System.Xml.Linq
 
 ''' <summary>
 ''' The user settings store of the program: a plain XML file holding, per profile, sections of
