@@ -21,12 +21,14 @@ Namespace WinAPI
         Public ReadOnly Property OfficeMaxVersion As String
             Get
                 Dim maxVersion As String = String.Empty
+                Dim maxNumber As Double = Double.NegativeInfinity
                 Using key As RegistryKey = Registry.LocalMachine.OpenSubKey(OfficeKey)
                     If key Is Nothing Then Return maxVersion
                     For Each name As String In key.GetSubKeyNames
                         Dim number As Double
-                        If name.EndsWith(".0") AndAlso Double.TryParse(name, Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, number) Then
-                            If maxVersion = "" OrElse number > Double.Parse(maxVersion, Globalization.CultureInfo.InvariantCulture) Then maxVersion = name
+                        If name.EndsWith(".0") AndAlso Double.TryParse(name, Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, number) AndAlso number > maxNumber Then
+                            maxNumber = number
+                            maxVersion = name
                         End If
                     Next
                 End Using
