@@ -11,4 +11,12 @@ export MONO_IOMAP=all
 export PATH="$root/stubs/excel:$PATH"
 excel.exe /regserver
 
-exec mono "$root/006_ZendaRoFPA/src/bin/Debug/net48/ZendaRoFPA.exe" "$@"
+# Mono names other processes after their launcher: a launcher named after the program lets the
+# program's check for a running copy find this one.
+out="$root/006_ZendaRoFPA/src/bin/Debug/net48"
+mono_bin="$(readlink -f "$(command -v mono)")"
+if [ "$mono_bin" -nt "$out/ZendaRoFPA" ]; then
+  cp "$mono_bin" "$out/ZendaRoFPA"
+fi
+
+exec "$out/ZendaRoFPA" "$out/ZendaRoFPA.exe" "$@"
