@@ -384,7 +384,7 @@ Public Class frmMain
 
         ' Written beside the workbook. The result is ignored, so a failed extract does not stop
         ' the launch.
-        ExtractUserPictureUsedByExcelWorkbook("ZendaRo_FPA.Dalnono_neu.JPG", String.Format("{0}Dalnono_neu.JPG", GetTempDirectoryPath))
+        ExtractUserPictureUsedByExcelWorkbook("ZendaRo_FPA.Dalnono_neu.JPG", IO.Path.Combine(GetTempDirectoryPath, "Dalnono_neu.JPG"))
 
         frm = New frmExcelHint
         frm.ShowDialog()
