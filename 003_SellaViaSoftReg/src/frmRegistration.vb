@@ -77,6 +77,7 @@ Namespace Global.SellaVia.SoftRegAuto
         End Sub
 
         Private Sub CheckButton_Click(sender As Object, e As EventArgs)
+            Dim heldAnswerKey As String = _SoftReg.Answerkey
             If _SoftReg.Check(txtAnswerKey.Text) Then
                 _SoftReg.Save()
                 TakeState()
@@ -85,6 +86,8 @@ Namespace Global.SellaVia.SoftRegAuto
                 RaiseEvent UnLock(Me, EventArgs.Empty)
             Else
                 _Message = If(_SoftReg.IsKeysOk, "DateExpired", "KeysWrong")
+                ' The shared instance holds the stored key's state again for later callers.
+                _SoftReg.Check(heldAnswerKey)
                 RefreshText(_Culture)
             End If
         End Sub

@@ -25,6 +25,8 @@ Public Class frmRegistrationTests
             Find(Of TextBox)(f, "txtAnswerKey").Text = "1234-5678"
             Find(Of Button)(f, "btnCheck").PerformClick()
             Assert.False(unlocked)
+            Assert.True(sr.IsOk)
+            Assert.True(sr.IsDemoVersion)
             Assert.True(start.Enabled)
             start.PerformClick()
             Assert.True(started)
