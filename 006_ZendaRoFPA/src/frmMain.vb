@@ -32,10 +32,10 @@ Public Class frmMain
     Private Event ExcelWorkbookClosed()
 
     ''' <summary>
-    ''' Raised from fsw_Created, so this runs on the watcher's worker thread, not the UI thread.
+    ''' Raised from fsw_Created, which the watcher runs on the UI thread through its
+    ''' SynchronizingObject.
     ''' </summary>
     Private Sub ShowmainForm() Handles Me.ExcelWorkbookClosed
-        CheckForIllegalCrossThreadCalls = False
         Try
             Me.WindowState = FormWindowState.Normal
             Me.Focus()
@@ -71,7 +71,7 @@ Public Class frmMain
         MyBase.OnLoad(e)
 
         Me.MaximizeBox = False
-        ' Saved for fsw_Created. It must be set before the watcher is enabled at 365.
+        ' The culture the main window starts in.
         Dim myCulture As Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         cGlobal._CurrentCulture = myCulture
 
@@ -98,13 +98,14 @@ Public Class frmMain
         End With
         Try
             fsw = New System.IO.FileSystemWatcher(GetTempDirectoryPath)
-            AddHandler fsw.Created, AddressOf fsw_Created
             With fsw
                 ' Only the marker file's appearance in the top folder is watched. Its creation is
                 ' taken to mean the workbook was closed.
                 .Filter = _FileSystemWatcherFilter
                 .IncludeSubdirectories = False
                 .NotifyFilter = NotifyFilters.FileName
+                ' Events are raised on this form's thread, which owns the controls they update.
+                .SynchronizingObject = Me
                 .EnableRaisingEvents = True
             End With
         Catch argExc As ArgumentException
@@ -463,14 +464,8 @@ Public Class frmMain
     Private Sub fsw_Created(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs) Handles fsw.Created
         KillMyworkingFiles(False)
 
-        ' This runs on a FileSystemWatcher worker thread, which does not carry the form's culture.
-        ' The culture saved in OnLoad is applied so the My.Resources text below is looked up in
-        ' the same language.
-        Dim _CurrentCulture As Globalization.CultureInfo = cGlobal._CurrentCulture
-        System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(_CurrentCulture.Name)
-        System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(_CurrentCulture.Name)
-        _CurrentCulture = Nothing
-
+        ' This runs on the UI thread, so the My.Resources text below is looked up in the form's
+        ' current language.
         With ToolStripStatusLabel
             .Image = My.Resources.Attention
             .Text = My.Resources.Msg_TheExcelWorkbookWasClosed
@@ -480,8 +475,8 @@ Public Class frmMain
 
     ''' <summary>
     ''' With True, the workbook and marker are deleted best-effort and errors are ignored. With
-    ''' False, the calling thread blocks for at least 2 s before the check: the watcher thread from
-    ''' fsw_Created, the UI thread from 600.
+    ''' False, the UI thread blocks for at least 2 s before the check, called from fsw_Created or
+    ''' from btnStartExcel_Click.
     ''' </summary>
     Private Sub KillMyworkingFiles(ByVal _DeleteTempFiles As Boolean)
         Dim FilenameTempFile As String = GetTempDirectoryPath()
@@ -529,7 +524,7 @@ Public Class frmMain
                                     System.Diagnostics.Debugger.Break()
                                 End If
                             Catch r As Exception
-                                MessageBox.Show(r.InnerException.ToString)
+                                MessageBox.Show(r.Message)
                             End Try
                         End If
 
@@ -622,7 +617,7 @@ Public Class frmMain
 
     Private Sub mnuConfigFileDialog_Click(sender As Object, e As EventArgs) Handles mnuConfigFileDialog.Click
 
-        Dim ConfigDataStore = New Object
+        Dim ConfigDataStore = New cConfigData
 
         If IO.File.Exists(cGlobal.ServerConfigurationFileName) Then
             ConfigDataStore = cXML_Serializer.XMLDeSerialize(Of cConfigData)(cGlobal.ServerConfigurationFileName)
