@@ -368,6 +368,7 @@ Partial Public Class frmSplash
             .DrawString(_headerText, myFont, Brushes.White, myPoint.X + myOffset, myPoint.Y + myOffset)
 
         End With
+        myFont.Dispose()
 
     End Sub
 
@@ -629,6 +630,8 @@ Partial Public Class frmSplash
     Private Sub RadDropDownList_SelectedIndexChanged(sender As Object, e As PositionChangedEventArgs) Handles ImageComboSprache.SelectedIndexChanged
         If ImageComboSprache.SelectedIndex > -1 Then
             ImageComboSprache.Text = ImageComboSprache.SelectedItem.Text
+        Else
+            Return
         End If
 
         _CurrentCulture = DirectCast(ImageComboSprache.SelectedItem.DataBoundItem, RadComboDropDownCountryItem).Name.ToString

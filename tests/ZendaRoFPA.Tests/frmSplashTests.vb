@@ -22,6 +22,8 @@ Public Class frmSplashTests
                 Assert.Equal({"de-DE", "en-GB"}, names.OrderBy(Function(name) name))
                 languages.SelectedIndex = names.IndexOf("de-DE")
                 Assert.Equal("Starten", start.Text)
+                languages.SelectedIndex = -1
+                Assert.Equal("Starten", start.Text)
                 languages.SelectedIndex = names.IndexOf("en-GB")
                 Assert.Equal("en-GB", thread.CurrentUICulture.Name)
                 Assert.Equal("Start", start.Text)
