@@ -126,7 +126,10 @@ Public Class DetectExcel
         Try
             ' A missing key makes OpenSubKey return Nothing, so GetValue raises
             ' NullReferenceException and an empty path is returned.
-            Dim o As Object = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\excel.exe").GetValue("Path")
+            Dim o As Object
+            Using key As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\excel.exe")
+                o = key.GetValue("Path")
+            End Using
             ' The Path value is joined to excel.exe with no separator, so it is expected to end in
             ' a backslash.
             Dim s As String = $"{o}excel.exe"

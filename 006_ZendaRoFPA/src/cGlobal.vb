@@ -234,8 +234,7 @@ Public Class NetFrameworkVersion
         End Get
     End Property
     ''' <summary>
-    ''' Every read scans the folder again and appends to _Versions, so a second read lists each
-    ''' version twice. Only a SecurityException becomes "Unknown". Any other error from listing the
+    ''' Every read scans the folder again and lists its versions anew in _Versions. Only a SecurityException becomes "Unknown". Any other error from listing the
     ''' folder, such as a missing directory, reaches the caller.
     ''' </summary>
     Public ReadOnly Property DetectInstalledFrameworkVersions() As String
@@ -256,6 +255,7 @@ Public Class NetFrameworkVersion
     Private Function DetermineFrameworkVersion(ByVal installationPath As String) As String
         ' get all directories starting with "v"
         AllVersion = Directory.GetDirectories(installationPath, "v*")
+        _Versions.Clear()
         ' Stays empty when no "v*" folder exists, and then empty is returned.
         Dim fwVersion As String = String.Empty
         Dim versionNo As Integer

@@ -34,7 +34,7 @@ Public Class cStartProcess
         exceptionDialog.ShowAppRestartCheckBox = False
         exceptionDialog.ShowReportErrorLabel = True
 
-        exceptionDialog.ShowDebugButton = True
+        ShowDebugButton(exceptionDialog)
 
         exceptionDialog.ShowDialog()
 

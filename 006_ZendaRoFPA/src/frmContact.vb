@@ -67,7 +67,7 @@ Public Class frmContact
         Catch Ex As Exception
             ' The code that runs if a problem occurs should be 
             ' placed in this block. 
-            MessageBox.Show(My.Resources.msgCouldNotStartEMailClient)
+            MessageBox.Show(My.Resources.UnableToOpenWeblink)
         End Try
     End Sub
 
