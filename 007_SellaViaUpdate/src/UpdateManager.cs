@@ -103,7 +103,14 @@ namespace SellaVia.Update
         private void CompareVersion()
         {
             var compare = new VersionComparer();
-            _updateResult = compare.Compare( _programData, _localFileName );
+            try
+            {
+                _updateResult = compare.Compare( _programData, _localFileName );
+            }
+            catch( Exception )
+            {
+                _updateResult.Status = UpdateState.Error;
+            }
         }
 
         /// <summary>
@@ -159,6 +166,10 @@ namespace SellaVia.Update
                 _updateResult.Status = UpdateState.Error;
                 fireSearchCompleted( _updateResult );
                 return false;
+            }
+            finally
+            {
+                ping.Dispose();
             }
 
             return true;

@@ -20,11 +20,12 @@ namespace SellaVia.Update
                 {
                     isProgramListed = true;
                     
-                    // Contains the local version of the watched program.
+                    // Contains the local version of the watched program. A part that the version
+                    // leaves out (-1) counts as 0, as a missing number in the updateinfo file does.
                     Version local = new System.Version( Int32.Parse( data.MajorRelease ), 
                                                         Int32.Parse( data.MinorRelease ), 
-                                                        Int32.Parse( data.Build ), 
-                                                        Int32.Parse( data.Revision ) );
+                                                        Math.Max( 0, Int32.Parse( data.Build ) ), 
+                                                        Math.Max( 0, Int32.Parse( data.Revision ) ) );
                     
                     int major, minor, build, revis;
                     Int32.TryParse( program.MajorRelease, out major );

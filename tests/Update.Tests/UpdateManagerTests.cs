@@ -43,7 +43,7 @@ namespace Update.Tests
         /// <summary>
         /// Answers one request with the update info; a slow server sends half of it and waits.
         /// </summary>
-        private void Serve(bool slow)
+        private void Serve(bool slow, string info = Info)
         {
             _listener.Start();
             new Thread(() =>
@@ -51,7 +51,7 @@ namespace Update.Tests
                 try
                 {
                     var response = _listener.GetContext().Response;
-                    var body = Encoding.UTF8.GetBytes(Info);
+                    var body = Encoding.UTF8.GetBytes(info);
                     response.ContentLength64 = body.Length;
                     response.OutputStream.Write(body, 0, slow ? body.Length / 2 : body.Length);
                     response.OutputStream.Flush();
@@ -88,11 +88,13 @@ namespace Update.Tests
             return result;
         }
 
-        [Fact]
-        public void OlderVersionFindsTheUpdate()
+        [Theory]
+        [InlineData("1.0.0.0")]
+        [InlineData("1.0")]
+        public void OlderVersionFindsTheUpdate(string version)
         {
             Serve(false);
-            var result = Search("ZendaRoFPA", "1.0.0.0");
+            var result = Search("ZendaRoFPA", version);
             Assert.Equal(UpdateState.Available, result.Status);
             Assert.Equal(Link, result.UpdateLink);
             Assert.Equal("1.1.0.0", result.Version);
@@ -110,6 +112,13 @@ namespace Update.Tests
         [Fact]
         public void NoServerGivesError()
         {
+            Assert.Equal(UpdateState.Error, Search("ZendaRoFPA", "1.0.0.0").Status);
+        }
+
+        [Fact]
+        public void InfoWithoutLinkGivesError()
+        {
+            Serve(false, Info.Replace("<Link Uri=\"" + Link + "\" />", ""));
             Assert.Equal(UpdateState.Error, Search("ZendaRoFPA", "1.0.0.0").Status);
         }
 
