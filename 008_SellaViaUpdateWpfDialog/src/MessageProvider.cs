@@ -21,7 +21,7 @@ namespace SellaVia.Update.WpfDialog
         {
             _messages = new List<string>();
             _messages.Add( string.Format( Properties.Resources.CheckForUpdatesMessage, GetAppName() ) );
-            _messages.Add( string.Format( Properties.Resources.UpdateFoundMessage, GetAppName(), oldVersion, newVersion ) );
+            _messages.Add( string.Format( Properties.Resources.UpdateFoundMessage, oldVersion, newVersion ) );
             _messages.Add( Properties.Resources.NoUpdateFoundMessage );
             _messages.Add( Properties.Resources.ConnectionErrorMessage );
             _messages.Add( Properties.Resources.UpdateProgressMessage );
@@ -44,8 +44,8 @@ namespace SellaVia.Update.WpfDialog
         #region Private Methods
 
         /// <summary>
-        /// This is the name shown in the prompt and update-found messages, even when a different
-        /// application name is used for the search.
+        /// This is the name shown in the prompt message, even when a different application name is
+        /// used for the search.
         /// </summary>
         private string GetAppName()
         {

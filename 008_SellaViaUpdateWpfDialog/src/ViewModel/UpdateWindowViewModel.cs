@@ -261,13 +261,14 @@ namespace SellaVia.Update.WpfDialog.ViewModel
         #region Private Methods
 
         /// <summary>
-        /// The progress is set to 100 after ShowSearchResults, for every status.
+        /// The progress is set to 100 before ShowSearchResults, which sets it back to 0 for a
+        /// cancelled search.
         /// </summary>
         void _updateMan_SearchCompleted(IUpdateResult result)
         {
-            ShowSearchResults(result);
-
             UpdateSearchProgress = 100;
+
+            ShowSearchResults(result);
         }
 
         void _updateMan_ProgressChanged(int percent)
