@@ -127,6 +127,8 @@ Public Class Print_PHYSICAL
 
             ABreite = GetDeviceCaps(hdcScreen, PHYSICALWIDTH) * 25.4 / (GetDeviceCaps(hdcScreen, LOGPIXELSX))
             AWidth = ABreite
+            graph.ReleaseHdc(hdcScreen)
+            graph.Dispose()
         Catch ex As Exception
 
         End Try
@@ -160,23 +162,25 @@ Public Class Print_PHYSICAL
             m_PrintHeight_PHYSICAL = GetDeviceCaps(hdcScreen, PHYSICALHEIGHT) * 25.4 / (GetDeviceCaps(hdcScreen, LOGPIXELSY))
             graph.ReleaseHdc(hdcScreen)
             graph.PageUnit = GraphicsUnit.Millimeter
+            graph.Dispose()
 
             ' Margins are measured from the paper edge, so the hard offset is subtracted, and a
-            ' margin smaller than the offset clamps to 0. Rectangle holds integers, so each result
-            ' is rounded to whole millimetres. For example, Left 15 with offset 4.23 gives X 11;
-            ' Width is min(210 - 11 - 10, HORZSIZE).
+            ' margin smaller than the offset clamps to 0. The right and bottom edges are measured
+            ' from the paper edge too, so the width and height lose the offset as well. Rectangle
+            ' holds integers, so each result is rounded to whole millimetres. For example, Left 15
+            ' with offset 4.23 gives X 11; Width is min(210 - 4.23 - 11 - 10, HORZSIZE).
             If Not PrintDoc.DefaultPageSettings.Landscape Then
                 m_MarginBounds.X = Math.Max(Left - m_OffSet_X, 0)
                 m_MarginBounds.Y = Math.Max(Top - m_OffSet_Y, 0)
-                m_MarginBounds.Width = Math.Min(m_PrintWidth_PHYSICAL - m_MarginBounds.X - Right, m_PrintWidth)
-                m_MarginBounds.Height = Math.Min(m_PrintHeight_PHYSICAL - m_MarginBounds.Y - Bottom, m_PrintHeight)
+                m_MarginBounds.Width = Math.Min(m_PrintWidth_PHYSICAL - m_OffSet_X - m_MarginBounds.X - Right, m_PrintWidth)
+                m_MarginBounds.Height = Math.Min(m_PrintHeight_PHYSICAL - m_OffSet_Y - m_MarginBounds.Y - Bottom, m_PrintHeight)
             Else
                 ' In landscape the top margin sets the horizontal start and the left margin the
                 ' vertical start. Right and Bottom are used as in portrait.
                 m_MarginBounds.X = Math.Max(Top - m_OffSet_X, 0)
                 m_MarginBounds.Y = Math.Max(Left - m_OffSet_Y, 0)
-                m_MarginBounds.Width = Math.Min(m_PrintWidth_PHYSICAL - m_MarginBounds.X - Right, m_PrintWidth)
-                m_MarginBounds.Height = Math.Min(m_PrintHeight_PHYSICAL - m_MarginBounds.Y - Bottom, m_PrintHeight)
+                m_MarginBounds.Width = Math.Min(m_PrintWidth_PHYSICAL - m_OffSet_X - m_MarginBounds.X - Right, m_PrintWidth)
+                m_MarginBounds.Height = Math.Min(m_PrintHeight_PHYSICAL - m_OffSet_Y - m_MarginBounds.Y - Bottom, m_PrintHeight)
             End If
         Catch ex As Exception
             ' Nothing in this class sets the flag back to False, so it stays True after any failed
@@ -219,6 +223,7 @@ Public Class Print_PHYSICAL
             m_PrintHeight = m_PrintHeight_PHYSICAL
 
             graph.PageUnit = GraphicsUnit.Millimeter
+            graph.Dispose()
 
             If Not PrintDoc.DefaultPageSettings.Landscape Then
                 m_MarginBounds.X = Math.Max(Left - m_OffSet_X, 0)

@@ -31,7 +31,7 @@ Public Class RecentFile_List
     ''' <summary>
     ''' Index 1..15 hold menu items; index 0 holds the separator.
     ''' </summary>
-    Default Public ReadOnly Property MnuItem(ByVal Index As Byte) As ToolStripMenuItem
+    Default Public ReadOnly Property MnuItem(ByVal Index As Byte) As ToolStripItem
         Get
             MnuItem = m_mnuItemFileList(Index)
         End Get
