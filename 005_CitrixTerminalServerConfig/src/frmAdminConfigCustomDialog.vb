@@ -65,11 +65,12 @@ Public Class frmAdminConfigCustomDialog
         _RegGeneralKey = RegGeneralKey
         FolderBrowserDialog.Description = My.Resources.PleaseSelectValidPath
 
-        picIcon.Image = ImageList.Images(1)
-
         ' _Data still holds its field-initializer instance here, so Fill_Fields reads from a new
         ' cConfigData.
         Fill_Fields(RegCode, RegGeneralKey)
+
+        ' Set after Fill_Fields, which shows image 0.
+        picIcon.Image = ImageList.Images(1)
 
     End Sub
 #End Region
@@ -181,7 +182,7 @@ Public Class frmAdminConfigCustomDialog
 
         Dim Path_ExcelWorkbook As String = txt_PathExcelWorkbook.Text
 
-        If (String.IsNullOrEmpty(Path_ExcelWorkbook) = False AndAlso File.Exists(Path_ExcelWorkbook) = True) Then
+        If (String.IsNullOrEmpty(Path_ExcelWorkbook) = False AndAlso Directory.Exists(Path_ExcelWorkbook) = True) Then
             FolderBrowserDialog.SelectedPath = Path_ExcelWorkbook
         End If
 
@@ -213,7 +214,7 @@ Public Class frmAdminConfigCustomDialog
     Private Sub btnUserSettingsPath_Click(sender As Object, e As System.EventArgs) Handles btnUserSettingsPath.Click
         Dim Path_ConfigFileUserSettings As String = txt_ConfigFileUserSettings.Text
 
-        If (String.IsNullOrEmpty(Path_ConfigFileUserSettings) = False AndAlso File.Exists(Path_ConfigFileUserSettings) = True) Then
+        If (String.IsNullOrEmpty(Path_ConfigFileUserSettings) = False AndAlso Directory.Exists(Path_ConfigFileUserSettings) = True) Then
             FolderBrowserDialog.SelectedPath = Path_ConfigFileUserSettings
         End If
 
