@@ -234,8 +234,9 @@ Public Class NetFrameworkVersion
         End Get
     End Property
     ''' <summary>
-    ''' Every read scans the folder again and lists its versions anew in _Versions. Only a SecurityException becomes "Unknown". Any other error from listing the
-    ''' folder, such as a missing directory, reaches the caller.
+    ''' Every read scans the folder again and lists its versions anew in _Versions. Only a
+    ''' SecurityException becomes "Unknown". Any other error from listing the folder, such as a
+    ''' missing directory, reaches the caller.
     ''' </summary>
     Public ReadOnly Property DetectInstalledFrameworkVersions() As String
         Get
