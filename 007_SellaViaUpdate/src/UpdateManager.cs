@@ -123,8 +123,10 @@ namespace SellaVia.Update
 
             try
             {
-                _webClient.DownloadFileAsync( _updateInfoFileUri, _localFileName );
+                // Set first: a fast download can complete, and hand on its result, before
+                // DownloadFileAsync returns.
                 _updateResult.Status = UpdateState.Searching;
+                _webClient.DownloadFileAsync( _updateInfoFileUri, _localFileName );
             }
             catch( Exception )
             {
