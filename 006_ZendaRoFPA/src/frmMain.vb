@@ -71,9 +71,6 @@ Public Class frmMain
         MyBase.OnLoad(e)
 
         Me.MaximizeBox = False
-        ' The culture the main window starts in.
-        Dim myCulture As Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
-        cGlobal._CurrentCulture = myCulture
 
         ' The configuration menu is only offered on a terminal server.
         If cGlobal.IsRunningOnCitrixOrTS Then
