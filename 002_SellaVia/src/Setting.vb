@@ -26,13 +26,16 @@ Public Class Setting
 
     ''' <summary>
     ''' An empty programName means this program, an empty fileName the default file
-    ''' %AppData%\Dalnono\programName\Settings.xml. A missing file gives an empty store.
+    ''' %AppData%\Dalnono\programName\Settings.xml, an existing folder the file Settings.xml in
+    ''' it. A missing file gives an empty store.
     ''' </summary>
     Public Shared Sub Load(ByVal programName As String, ByVal profile As String, ByVal fileName As String)
         If String.IsNullOrEmpty(programName) Then programName = Application.ProductName
         If String.IsNullOrEmpty(profile) Then profile = "Default"
         If String.IsNullOrEmpty(fileName) Then
             fileName = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Dalnono", programName, "Settings.xml")
+        ElseIf Directory.Exists(fileName) Then
+            fileName = Path.Combine(fileName, "Settings.xml")
         End If
 
         m_FileName = fileName
