@@ -4,7 +4,7 @@
 set -euo pipefail
 root="$(cd "$(dirname "$0")" && pwd)"
 
-dotnet build "$root/006_ZendaRoFPA/src/ZendaRoFPA.vbproj" -nologo -v q
+dotnet build "$root/ZendaRo_FPA/ZendaRoFPA.vbproj" -nologo -v q
 dotnet build "$root/stubs/excel/ExcelStandIn.csproj" -nologo -v q
 
 export MONO_IOMAP=all
@@ -13,7 +13,7 @@ excel.exe /regserver
 
 # Mono names other processes after their launcher: a launcher named after the program lets the
 # program's check for a running copy find this one.
-out="$root/006_ZendaRoFPA/src/bin/Debug/net48"
+out="$root/ZendaRo_FPA/bin/Debug/net48"
 mono_bin="$(readlink -f "$(command -v mono)")"
 if [ "$mono_bin" -nt "$out/ZendaRoFPA" ]; then
   cp "$mono_bin" "$out/ZendaRoFPA"

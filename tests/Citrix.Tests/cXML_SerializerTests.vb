@@ -1,5 +1,5 @@
 ''' <summary>
-''' The config file of part 005: cConfigData written and read back as XML.
+''' The config file of Citrix_TerminalServer_Config: cConfigData written and read back as XML.
 ''' </summary>
 Public Class cXML_SerializerTests
 

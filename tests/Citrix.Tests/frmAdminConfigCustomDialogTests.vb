@@ -1,6 +1,6 @@
 ''' <summary>
-''' The admin dialog of part 005, given stored data and a key that is not the general key, so it
-''' starts locked. Only Cancel is clicked.
+''' The admin dialog of Citrix_TerminalServer_Config, given stored data and a key that is not the
+''' general key, so it starts locked. Only Cancel is clicked.
 ''' </summary>
 Public Class frmAdminConfigCustomDialogTests
 

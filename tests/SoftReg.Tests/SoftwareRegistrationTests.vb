@@ -1,6 +1,6 @@
 ''' <summary>
-''' The licence check of part 003. Each check from settings uses a program name of its own, so it
-''' reads its own settings file. No test makes a valid answer key.
+''' The licence check of SellaVia.SoftReg. Each check from settings uses a program name of its
+''' own, so it reads its own settings file. No test makes a valid answer key.
 ''' </summary>
 <Collection("SoftReg")>
 Public Class SoftwareRegistrationTests
