@@ -100,7 +100,7 @@ Public Class frmAdminConfigCustomDialog
     ''' Copies the boxes into Data. txt_Reserve is not copied, and GeneralKey is set only in
     ''' btnRegister_Click.
     ''' </summary>
-    Private Sub Wrote_Fields()
+    Private Sub Write_Fields()
 
 
         Data.RequestKey = txt_SoftwareRequestCode.Text
@@ -130,7 +130,7 @@ Public Class frmAdminConfigCustomDialog
     ''' </summary>
     Private Sub btnOK_Click(sender As System.Object, e As System.EventArgs) Handles btnOK.Click
 
-        Wrote_Fields()
+        Write_Fields()
         btnAccept.Enabled = True
 
     End Sub
@@ -233,7 +233,7 @@ Public Class frmAdminConfigCustomDialog
     Private Shared STR_newLine As String = "%0d%0a"
     Private Shared STR_line As String = "______________________________"
 
-    Private Shared Sub SendEmailWithRequestForRegistrationExtracted(_mailBody As String, _mailSubject As String, aMailApp As System.Diagnostics.Process)
+    Private Shared Sub SendEmailWithRequestForRegistration(_mailBody As String, _mailSubject As String, aMailApp As System.Diagnostics.Process)
         With aMailApp
             ' The mailto URI is address, then subject, then body, so the subject must begin with
             ' "?" and the body with "&" for the query to parse.
@@ -278,7 +278,7 @@ Public Class frmAdminConfigCustomDialog
                     STR_mailBody_F = .ToString
                 End With
 
-                SendEmailWithRequestForRegistrationExtracted(STR_mailBody_F, STR_MailSubject, mailApp)
+                SendEmailWithRequestForRegistration(STR_mailBody_F, STR_MailSubject, mailApp)
             End Using
 
         Catch ex As System.ComponentModel.Win32Exception
@@ -308,8 +308,8 @@ Public Class frmAdminConfigCustomDialog
 
     Private Function CountryCodeForRegistration() As Integer
         ' Uses the UI culture, not the formatting culture.
-        Dim CulturName As String = Thread.CurrentThread.CurrentUICulture.Name
-        Select Case CulturName
+        Dim CultureName As String = Thread.CurrentThread.CurrentUICulture.Name
+        Select Case CultureName
 
             Case "de-DE", "de-AT"
                 Return 49

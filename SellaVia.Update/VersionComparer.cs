@@ -27,14 +27,14 @@ namespace SellaVia.Update
                                                         Math.Max( 0, Int32.Parse( data.Build ) ), 
                                                         Math.Max( 0, Int32.Parse( data.Revision ) ) );
                     
-                    int major, minor, build, revis;
+                    int major, minor, build, revision;
                     Int32.TryParse( program.MajorRelease, out major );
                     Int32.TryParse( program.MinorRelease, out minor );
                     Int32.TryParse( program.Build, out build );
-                    Int32.TryParse( program.Revision, out revis );
+                    Int32.TryParse( program.Revision, out revision );
 
                     // Contains the version in the updateinfo file.
-                    Version current = new System.Version( major, minor, build, revis );
+                    Version current = new System.Version( major, minor, build, revision );
 
                     if( local.CompareTo( current ) < 0 )
                     {

@@ -25,7 +25,7 @@ Public Class DetectExcel
 
         _OfficeVersion = Api.OfficeMaxVersion
         _isExcelInstalled = Api.IsOfficeAppInstalled(WinAPI.WinAPI.eOfficeApps.XL)
-        _PathToExcelExe = PathToExelExe_FromRegistry()
+        _PathToExcelExe = PathToExcelExe_FromRegistry()
 
         ' The bitness check runs only for a non-empty path that exists on disk and on a 64-bit OS,
         ' so IsExcelx64 stays False otherwise.
@@ -47,7 +47,7 @@ Public Class DetectExcel
     Private Function CheckIsFile64bit(filestream As FileStream) As Boolean
 
 
-        Dim b32bit As Boolean = False
+        Dim is64Bit As Boolean = False
         Dim bBuffer As Byte() = New Byte(3) {}
 
         ' Offset 60 (0x3C) of the DOS header holds the file offset of the PE signature.
@@ -78,18 +78,18 @@ Public Class DetectExcel
                 ElseIf i = &H20B Then
                     '64bit
                     _DummyText_is64Bit &= String.Format("File {0} is 64bit!" & Environment.NewLine, filestream.Name)
-                    b32bit = True
+                    is64Bit = True
                 End If
             Else
                 _DummyText_is64Bit = "No PE File!"
-                Return b32bit
+                Return is64Bit
             End If
         Else
             _DummyText_is64Bit = "Wrong Offset or no PE File!"
-            Return b32bit
+            Return is64Bit
         End If
 
-        Return b32bit
+        Return is64Bit
     End Function
     Public ReadOnly Property ExcelExe_Found As Boolean
         Get
@@ -121,7 +121,7 @@ Public Class DetectExcel
             Return _PathToExcelExe
         End Get
     End Property
-    Private Function PathToExelExe_FromRegistry() As String
+    Private Function PathToExcelExe_FromRegistry() As String
 
         Try
             ' A missing key makes OpenSubKey return Nothing, so GetValue raises

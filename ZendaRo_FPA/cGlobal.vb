@@ -393,7 +393,7 @@ Public Class cGlobal
     Private Shared _RunWithOutUpdateCheck As Boolean
     Private Shared _RunWithoutUseOfExistingUserSettings As Boolean
 
-    Private Shared _RundWithoutUseOfVirtualizedEnvironment As Boolean
+    Private Shared _RunWithoutUseOfVirtualizedEnvironment As Boolean
     ''' <summary>
     ''' Must match the "Local" value cStartProcess compares against. Main overwrites it with the
     ''' detected environment.
@@ -496,12 +496,12 @@ Public Class cGlobal
 
     End Function
 
-    Public Shared Property RundWithoutUseOfVirtualizedEnvironment() As Boolean
+    Public Shared Property RunWithoutUseOfVirtualizedEnvironment() As Boolean
         Get
-            Return _RundWithoutUseOfVirtualizedEnvironment
+            Return _RunWithoutUseOfVirtualizedEnvironment
         End Get
         Set(ByVal value As Boolean)
-            _RundWithoutUseOfVirtualizedEnvironment = value
+            _RunWithoutUseOfVirtualizedEnvironment = value
         End Set
     End Property
 
@@ -540,7 +540,7 @@ Public Class cGlobal
         End Set
     End Property
 
-    Public Shared ReadOnly Property IP_AdressDalnonoWebite() As String
+    Public Shared ReadOnly Property IP_AdressDalnonoWebsite() As String
         Get
             Return _IP_AdressDalnonoWebsite
         End Get

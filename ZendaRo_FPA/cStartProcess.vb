@@ -50,7 +50,7 @@ Public Class cStartProcess
     ''' 50727 gives "v2.0.50727".
     ''' </summary>
     Private Shared Function VersionOfCLRWithServicePackNumber() As String
-        Const str_RegistryEntrySevicePack As String = "SP"
+        Const str_RegistryEntryServicePack As String = "SP"
 
         Dim msg As String
 
@@ -62,9 +62,9 @@ Public Class cStartProcess
 
         Dim regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine
 
-        Dim k_1 As Microsoft.Win32.RegistryKey = regKey.OpenSubKey(System.String.Concat("Software\Microsoft\NET Framework Setup\NDP\", str_RegistryEntryCLR_Version))
+        Dim ndpKey As Microsoft.Win32.RegistryKey = regKey.OpenSubKey(System.String.Concat("Software\Microsoft\NET Framework Setup\NDP\", str_RegistryEntryCLR_Version))
 
-        Dim sp As Object = k_1.GetValue(str_RegistryEntrySevicePack)
+        Dim sp As Object = ndpKey.GetValue(str_RegistryEntryServicePack)
 
         msg = "CLR " & str_RegistryEntryCLR_Version & " " & "ServicePack " & CInt(sp).ToString
 
@@ -156,7 +156,7 @@ Public Class cStartProcess
 
                     Case "/-v", "-v"
 
-                        cGlobal.RundWithoutUseOfVirtualizedEnvironment = True
+                        cGlobal.RunWithoutUseOfVirtualizedEnvironment = True
 
                     Case "?", "/?", "/ -?", "/-?", "-?", "Help", "/Help", "/ -Help"
 
@@ -189,11 +189,11 @@ Public Class cStartProcess
         ' Detected before the arguments are read, because -v overrides this value afterwards.
         cGlobal.RuntimeEnvironment = Citrix_TerminalServer_Config.cHelper.GetTypeOfRuntimeEnvironment("")
 
-        IsAllreadyRunning()
+        IsAlreadyRunning()
 
         EvaluateStartArguments()
 
-        If Not cGlobal.RundWithoutUseOfVirtualizedEnvironment Then
+        If Not cGlobal.RunWithoutUseOfVirtualizedEnvironment Then
 
             Select Case cGlobal.RuntimeEnvironment
 
@@ -330,7 +330,7 @@ Public Class cStartProcess
 
     End Sub
 
-    Private Shared Sub IsAllreadyRunning()
+    Private Shared Sub IsAlreadyRunning()
 
         ' Überprüfen, ob Software noch in Ausführung
         Dim starterproz() As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess.ProcessName)

@@ -33,7 +33,7 @@ Partial Class frmMain
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
         Me.mnuWarranty = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
-        Me.mnuAboutm = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuAbout = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuChangeLanguage = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuDE = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuEN = New System.Windows.Forms.ToolStripMenuItem()
@@ -47,11 +47,11 @@ Partial Class frmMain
         Me.ToolStripStatusLabel_Update = New System.Windows.Forms.ToolStripStatusLabel()
         Me.ToolStripProgressBar_Update = New System.Windows.Forms.ToolStripProgressBar()
         Me.VisualStudio2012LightTheme1 = New Telerik.WinControls.Themes.VisualStudio2012LightTheme()
-        Me.RadPanelBackgroudImage = New Telerik.WinControls.UI.RadPanel()
+        Me.RadPanelBackgroundImage = New Telerik.WinControls.UI.RadPanel()
         Me.RadPanelButtons = New Telerik.WinControls.UI.RadPanel()
         Me.MenuStrip1.SuspendLayout()
         Me.StatusStrip.SuspendLayout()
-        CType(Me.RadPanelBackgroudImage, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.RadPanelBackgroundImage, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.RadPanelButtons, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.RadPanelButtons.SuspendLayout()
         CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -76,7 +76,7 @@ Partial Class frmMain
         '
         'ToolStripMenuItem1
         '
-        Me.ToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ContactToolStripMenuItem, Me.ToolStripSeparator3, Me.mnuRegistration, Me.mnuUpdate, Me.mnuUpdateAuto, Me.mnuAskMeAutoCheck, Me.ToolStripSeparator1, Me.mnuWarranty, Me.ToolStripSeparator2, Me.mnuAboutm, Me.mnuChangeLanguage, Me.mnuConfigFileDialog})
+        Me.ToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ContactToolStripMenuItem, Me.ToolStripSeparator3, Me.mnuRegistration, Me.mnuUpdate, Me.mnuUpdateAuto, Me.mnuAskMeAutoCheck, Me.ToolStripSeparator1, Me.mnuWarranty, Me.ToolStripSeparator2, Me.mnuAbout, Me.mnuChangeLanguage, Me.mnuConfigFileDialog})
         Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
         resources.ApplyResources(Me.ToolStripMenuItem1, "ToolStripMenuItem1")
         '
@@ -127,10 +127,10 @@ Partial Class frmMain
         Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
         resources.ApplyResources(Me.ToolStripSeparator2, "ToolStripSeparator2")
         '
-        'mnuAboutm
+        'mnuAbout
         '
-        Me.mnuAboutm.Name = "mnuAboutm"
-        resources.ApplyResources(Me.mnuAboutm, "mnuAboutm")
+        Me.mnuAbout.Name = "mnuAbout"
+        resources.ApplyResources(Me.mnuAbout, "mnuAbout")
         '
         'mnuChangeLanguage
         '
@@ -200,10 +200,10 @@ Partial Class frmMain
         resources.ApplyResources(Me.ToolStripProgressBar_Update, "ToolStripProgressBar_Update")
         Me.ToolStripProgressBar_Update.Style = System.Windows.Forms.ProgressBarStyle.Marquee
         '
-        'RadPanelBackgroudImage
+        'RadPanelBackgroundImage
         '
-        resources.ApplyResources(Me.RadPanelBackgroudImage, "RadPanelBackgroudImage")
-        Me.RadPanelBackgroudImage.Name = "RadPanelBackgroudImage"
+        resources.ApplyResources(Me.RadPanelBackgroundImage, "RadPanelBackgroundImage")
+        Me.RadPanelBackgroundImage.Name = "RadPanelBackgroundImage"
         '
         'RadPanelButtons
         '
@@ -221,7 +221,7 @@ Partial Class frmMain
         Me.BackColor = System.Drawing.SystemColors.Control
         Me.CancelButton = Me.btnBeenden
         Me.Controls.Add(Me.RadPanelButtons)
-        Me.Controls.Add(Me.RadPanelBackgroudImage)
+        Me.Controls.Add(Me.RadPanelBackgroundImage)
         Me.Controls.Add(Me.StatusStrip)
         Me.Controls.Add(Me.MenuStrip1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
@@ -233,7 +233,7 @@ Partial Class frmMain
         Me.MenuStrip1.PerformLayout()
         Me.StatusStrip.ResumeLayout(False)
         Me.StatusStrip.PerformLayout()
-        CType(Me.RadPanelBackgroudImage, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.RadPanelBackgroundImage, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.RadPanelButtons, System.ComponentModel.ISupportInitialize).EndInit()
         Me.RadPanelButtons.ResumeLayout(False)
         CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
@@ -246,7 +246,7 @@ Partial Class frmMain
     Friend WithEvents mnuApplicationClose As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuRegistration As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuAboutm As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAbout As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btnStartExcel As System.Windows.Forms.Button
     Friend WithEvents btnBeenden As System.Windows.Forms.Button
     Friend WithEvents StatusStrip As System.Windows.Forms.StatusStrip
@@ -268,6 +268,6 @@ Partial Class frmMain
     Friend WithEvents mnuUpdateAuto As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuAskMeAutoCheck As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents VisualStudio2012LightTheme1 As Telerik.WinControls.Themes.VisualStudio2012LightTheme
-    Friend WithEvents RadPanelBackgroudImage As Telerik.WinControls.UI.RadPanel
+    Friend WithEvents RadPanelBackgroundImage As Telerik.WinControls.UI.RadPanel
     Friend WithEvents RadPanelButtons As Telerik.WinControls.UI.RadPanel
 End Class

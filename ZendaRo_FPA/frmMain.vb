@@ -169,7 +169,7 @@ Public Class frmMain
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
-        RadPanelBackgroudImage.BackgroundImage = My.Resources.frmMain_Background
+        RadPanelBackgroundImage.BackgroundImage = My.Resources.frmMain_Background
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
         If Not Data Is Nothing Then
             _Data = Data
@@ -218,7 +218,7 @@ Public Class frmMain
         End Using
     End Sub
 
-    Private Sub AboutToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles mnuAboutm.Click
+    Private Sub AboutToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles mnuAbout.Click
         Dim m As New frmAbout
         m.ShowDialog()
 
@@ -390,7 +390,7 @@ Public Class frmMain
         Me.WindowState = FormWindowState.Minimized
         ' Disabled so a second copy is not extracted over the file Excel has open.
         btnStartExcel.Enabled = False
-        StartExel_Proc(myFilename)
+        StartExcel_Proc(myFilename)
     End Sub
     Public Property Data As Citrix_TerminalServer_Config.cConfigData
         Get
@@ -415,7 +415,7 @@ Public Class frmMain
     ''' file path is quoted for spaces. On failure, the form is restored and only the status line
     ''' reports it.
     ''' </summary>
-    Private Sub StartExel_Proc(ByVal Filename As String)
+    Private Sub StartExcel_Proc(ByVal Filename As String)
         proc.EnableRaisingEvents = True
         proc.StartInfo.FileName = "excel.exe"
         proc.StartInfo.Arguments = String.Format("""{0}""", Filename)
@@ -586,7 +586,7 @@ Public Class frmMain
 
         resources.ApplyResources(Me, "$Me", m_CurrentCulture)
 
-        ApplyRessourcesAllControls(Me, resources, m_CurrentCulture)
+        ApplyResourcesAllControls(Me, resources, m_CurrentCulture)
         ' The thread culture is set after reapplying, so later My.Resources lookups on this thread
         ' use the chosen language.
         System.Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(Culture)
@@ -602,11 +602,11 @@ Public Class frmMain
     ''' Walks child controls depth-first and applies each one's resources by its Name, children
     ''' before their parent.
     ''' </summary>
-    Private Sub ApplyRessourcesAllControls(ByVal control As Control, ByVal resManager As ComponentModel.ComponentResourceManager, ByVal cInfo As Globalization.CultureInfo)
+    Private Sub ApplyResourcesAllControls(ByVal control As Control, ByVal resManager As ComponentModel.ComponentResourceManager, ByVal cInfo As Globalization.CultureInfo)
         For Each ctrl As Control In control.Controls
 
             If ctrl.Controls.Count > 0 Then
-                ApplyRessourcesAllControls(ctrl, resManager, cInfo)
+                ApplyResourcesAllControls(ctrl, resManager, cInfo)
             End If
             resManager.ApplyResources(ctrl, ctrl.Name, cInfo)
         Next
@@ -655,12 +655,12 @@ Public Class frmMain
     ''' <remarks></remarks>
     Private Function BackgroundUpdater_AskUser() As Boolean
         If _BackGroundUpdaterAskUser Then
-            Dim AppicationName As String = "Δ U - FPA"
-            Dim ApplicationTitle As String = String.Format(My.Resources.BackGroundUpdaterAskUser_Caption, AppicationName)
+            Dim ApplicationName As String = "Δ U - FPA"
+            Dim ApplicationTitle As String = String.Format(My.Resources.BackGroundUpdaterAskUser_Caption, ApplicationName)
             Dim NewLine As String = Environment.NewLine
-            Dim Message As String = String.Format(My.Resources.BackGroundUpdaterAskUser_Caption_0, AppicationName, NewLine)
+            Dim Message As String = String.Format(My.Resources.BackGroundUpdaterAskUser_Caption_0, ApplicationName, NewLine)
             Dim Message1 As String = String.Format(My.Resources.BackGroundUpdaterAskUser_Caption_1, NewLine)
-            Dim Message2 As String = String.Format(My.Resources.BackGroundUpdaterAskUser_2, AppicationName)
+            Dim Message2 As String = String.Format(My.Resources.BackGroundUpdaterAskUser_2, ApplicationName)
 
             Using dLgBackgroundUpdate As New frmCustomDialog(True, String.Format("{0}{1}{2}{3}{4}{5}", Message, NewLine, Message1, NewLine, Message2, NewLine), ApplicationTitle, 2, False)
                 dLgBackgroundUpdate.ShowDialog()
@@ -693,9 +693,9 @@ Public Class frmMain
 
             If cGlobal.BackgroundUpdaterAutomaticAllowed AndAlso cGlobal.RunWithoutSoftWareRegistration = False Then
                 Dim CurrentApplicationName As String = Application.ProductName
-                Dim BackGroundUpdateChheck As New BackgroundUpdateCheck
-                AddHandler BackGroundUpdateChheck.UpdateSearchCompleted, AddressOf Disable_UpdateProgressBar
-                BackGroundUpdateChheck.Start(CurrentApplicationName)
+                Dim BackgroundUpdateChecker As New BackgroundUpdateCheck
+                AddHandler BackgroundUpdateChecker.UpdateSearchCompleted, AddressOf Disable_UpdateProgressBar
+                BackgroundUpdateChecker.Start(CurrentApplicationName)
             Else
                 BackGroundUpdater_DoNotShow()
             End If

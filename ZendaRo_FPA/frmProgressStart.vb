@@ -1,6 +1,6 @@
 Public Class frmProgressStart
 
-    Private Sub frmProgressWindow_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmProgressStart_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The designer leaves the spinner inactive, so it starts spinning only here.
         LoadingCircle1.Active = True
 

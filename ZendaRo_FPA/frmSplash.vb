@@ -60,7 +60,7 @@ Partial Public Class frmSplash
     ''' A SessionName starting with ICA or RDP counts as a remote session; an unset variable,
     ''' Console or any other value counts as local.
     ''' </summary>
-    Private Function IsAppRuningOnCITRIX() As Boolean
+    Private Function IsAppRunningOnCitrix() As Boolean
         If Environment.GetEnvironmentVariable("SessionName") Is Nothing Then
             Return False
         Else
@@ -87,7 +87,7 @@ Partial Public Class frmSplash
         ' Only the Else branch sets _ISoftReg, and CheckVersionLimit reads it without a check, so
         ' every path that calls CheckVersionLimit must have passed through that branch. Or
         ' evaluates both operands.
-        If IsAppRuningOnCITRIX() Or cGlobal.RunWithoutSoftWareRegistration Then
+        If IsAppRunningOnCitrix() Or cGlobal.RunWithoutSoftWareRegistration Then
             ' Outside the debugger, skipping the registration shows nothing.
             If Debugger.IsAttached Then
                 '
@@ -157,7 +157,7 @@ Partial Public Class frmSplash
             'Versionsbegrenzung beim start einbinden
             If (Not _ISoftReg.CheckFromSettings()) Or (_ISoftReg.RemainingTerm < _LimitRemainingDays) Then
 
-                cGlobal.IsOnline = IsOnline(cGlobal.IP_AdressDalnonoWebite)
+                cGlobal.IsOnline = IsOnline(cGlobal.IP_AdressDalnonoWebsite)
 
                 ' Start stays hidden until the registration form raises UnLock; its Start event is
                 ' routed to StartButton_Click so the user can also start from the panel.
@@ -392,7 +392,7 @@ Partial Public Class frmSplash
 
     Private Sub ImageComboSprache_SelectedIndexChanged(sender As Object, e As EventArgs)
         StartButton.Enabled = True
-        ChangeCuture()
+        ChangeCulture()
         StartButton.BringToFront()
 
         RefreshText()
@@ -402,7 +402,7 @@ Partial Public Class frmSplash
     ''' A missing or invalid culture name falls back to de-DE. Only the calling thread's cultures
     ''' change.
     ''' </summary>
-    Private Sub ChangeCuture()
+    Private Sub ChangeCulture()
 
         Try
             Dim _ct As System.Globalization.CultureInfo = New System.Globalization.CultureInfo(_CurrentCulture)
@@ -423,13 +423,13 @@ Partial Public Class frmSplash
         End Try
     End Sub
 
-    Private Sub ApplyRessourcesAllControls(control As Control, resManager As ComponentModel.ComponentResourceManager, cultInfo As CultureInfo)
+    Private Sub ApplyResourcesAllControls(control As Control, resManager As ComponentModel.ComponentResourceManager, cultInfo As CultureInfo)
 
         For Each ctrl As Control In control.Controls
 
             If ctrl.Controls.Count > 0 Then
 
-                ApplyRessourcesAllControls(ctrl, resManager, cultInfo)
+                ApplyResourcesAllControls(ctrl, resManager, cultInfo)
 
             End If
 
@@ -439,7 +439,7 @@ Partial Public Class frmSplash
 
                 For Each c As Control In RegistrationPanel.Controls
 
-                    ApplyRessourcesAllControls(c, resManager, cultInfo)
+                    ApplyResourcesAllControls(c, resManager, cultInfo)
 
                 Next
 
@@ -458,7 +458,7 @@ Partial Public Class frmSplash
         Try
 
             ' My.Resources reads with the thread's UI culture, so these texts follow the culture
-            ' set by ChangeCuture. On an error the previous texts stay.
+            ' set by ChangeCulture. On an error the previous texts stay.
             _headerText = My.Resources.SplashHeaderText
             Me.StartButton.Text = My.Resources.SplashStartButtonText
 
@@ -477,7 +477,7 @@ Partial Public Class frmSplash
     Private _CurrentPosition As Point = New Point()
     Private _MouseButton As MouseButtons = MouseButtons.None
     <DebuggerStepThrough()>
-    Private Sub OnMouseDown(ByVal Sender As Object,
+    Private Sub frmSplash_MouseDown(ByVal Sender As Object,
                             ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
 
         _MouseButton = DirectCast(e.Button, MouseButtons)
@@ -491,7 +491,7 @@ Partial Public Class frmSplash
     End Sub
 
     <DebuggerStepThrough()>
-    Private Sub OnMouseMove(ByVal Sender As Object,
+    Private Sub frmSplash_MouseMove(ByVal Sender As Object,
                             ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
 
         Select Case _MouseButton
@@ -510,7 +510,7 @@ Partial Public Class frmSplash
     End Sub
 
     <DebuggerStepThrough()>
-    Private Sub OnMouseUp(ByVal Sender As Object,
+    Private Sub frmSplash_MouseUp(ByVal Sender As Object,
                           ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
 
         _MouseButton = MouseButtons.None
@@ -612,7 +612,7 @@ Partial Public Class frmSplash
 
     ''' <summary>
     ''' Hide first so the splash vanishes at once; _Aborted is cleared before Close, so OnClosing
-    ''' and the caller see a normal start. ChangeCuture runs again so the thread leaving the splash
+    ''' and the caller see a normal start. ChangeCulture runs again so the thread leaving the splash
     ''' carries the chosen culture. AcceptButton and CancelButton both point to this button, so
     ''' Enter and Escape also land here.
     ''' </summary>
@@ -621,7 +621,7 @@ Partial Public Class frmSplash
         Me.Hide()
         _Aborted = False
 
-        ChangeCuture()
+        ChangeCulture()
 
         Me.Close()
 
@@ -639,7 +639,7 @@ Partial Public Class frmSplash
         ImageComboSprache.Tag = _CurrentCulture
 
         StartButton.Enabled = True
-        ChangeCuture()
+        ChangeCulture()
         StartButton.BringToFront()
 
         RefreshText()
