@@ -137,8 +137,6 @@ Public Class frmAdminConfigCustomDialog
 
     Private Sub btnAccept_Click(sender As System.Object, e As System.EventArgs) Handles btnAccept.Click
 
-        Dim CXML As New cXML_Serializer
-
         Try
             ' Serializes Data as it stands, so text box edits are included only if btnOK copied
             ' them first. The file goes next to the executing assembly and replaces any existing
@@ -148,7 +146,7 @@ Public Class frmAdminConfigCustomDialog
             Me.DialogResult = DialogResult.OK
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
 
             ' A failed save still closes the dialog, but with Cancel, so the caller can tell it
             ' apart from a successful save.
@@ -250,7 +248,6 @@ Public Class frmAdminConfigCustomDialog
 
     Private Sub EMailLabel_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles EMailLabel.LinkClicked
 
-        Dim STR_TargetAdress As String
         Dim STR_mailBody As New StringBuilder
         Dim STR_mailBody_F As String = String.Empty
         Dim STR_MailSubject As String = String.Empty

@@ -21,13 +21,10 @@ Public Class Common
     Public Shared Function GetCountryNameEnglish(_Country As String) As String
         If Not String.IsNullOrEmpty(_Country.ToUpper) Then
             ' An unrecognised culture code throws CultureNotFoundException.
-            Dim i As New CultureInfo(_Country)
-            Dim _tmp As String = i.EnglishName
+            Dim englishName As String = New CultureInfo(_Country).EnglishName
             ' Takes the text after the last "(", so "English (United States)" gives "United
             ' States". With no "(", as in "German", the whole name is returned.
-            Dim _strCtry As String = _tmp.Substring(_tmp.LastIndexOf("(") + 1).Replace(")", "").Trim
-            i = Nothing
-            Return _strCtry
+            Return englishName.Substring(englishName.LastIndexOf("(") + 1).Replace(")", "").Trim
         Else
             Return String.Empty
         End If

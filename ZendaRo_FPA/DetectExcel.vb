@@ -66,7 +66,6 @@ Public Class DetectExcel
                 ' Skips the 20-byte COFF file header so the next two bytes are the optional header
                 ' magic.
                 filestream.Read(bBuffer, 0, 20)
-                Dim fm As Integer = BitConverter.ToInt16(bBuffer, 0)
                 bBuffer = New Byte(1) {}
                 filestream.Read(bBuffer, 0, 2)
                 Dim i As Integer = BitConverter.ToInt16(bBuffer, 0)
@@ -132,9 +131,7 @@ Public Class DetectExcel
             End Using
             ' The Path value is joined to excel.exe with no separator, so it is expected to end in
             ' a backslash.
-            Dim s As String = $"{o}excel.exe"
-
-            Return s
+            Return $"{o}excel.exe"
         Catch ex As NullReferenceException
             Return String.Empty
         Catch ex As Exception

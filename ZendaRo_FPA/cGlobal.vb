@@ -259,16 +259,13 @@ Public Class NetFrameworkVersion
         _Versions.Clear()
         ' Stays empty when no "v*" folder exists, and then empty is returned.
         Dim fwVersion As String = String.Empty
-        Dim versionNo As Integer
 
         ' loop through the directories
         For Each version As String In AllVersion
             ' get the framework version
-            fwVersion = ExtractFrameworkVersionNo(AllVersion(versionNo))
+            fwVersion = ExtractFrameworkVersionNo(version)
             ' Holds the number without the leading "v", e.g. "2.0" for folder "v2.0".
             _Versions.Add(fwVersion)
-            ' increase versionNo, which is used as array index
-            versionNo += 1
         Next
 
         ' Matching is by substring, so one entry can set several flags. When several entries match
@@ -363,7 +360,7 @@ Public Class cGlobal
 
     Public Shared IsBeta As Boolean
 
-    Public Shared Version As String = Application.ProductVersion.ToString
+    Public Shared Version As String = Application.ProductVersion
     Private Shared _IP_AdressDalnonoWebsite As String = My.Settings.IP_AdressDalnonoWebsite
 
 #Region " Variables BackgroundUpdater "

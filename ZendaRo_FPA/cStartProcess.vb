@@ -58,8 +58,6 @@ Public Class cStartProcess
 
         Dim str_RegistryEntryCLR_Version = String.Format("v{0}.{1}.{2}", version.Major, version.Minor, version.Build)
 
-        version = Nothing
-
         Dim regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine
 
         Dim ndpKey As Microsoft.Win32.RegistryKey = regKey.OpenSubKey(System.String.Concat("Software\Microsoft\NET Framework Setup\NDP\", str_RegistryEntryCLR_Version))
@@ -138,7 +136,7 @@ Public Class cStartProcess
 
             For i = 0 To args.Count - 1
 
-                Dim s As String = args(i).ToString.Trim
+                Dim s As String = args(i).Trim
 
                 Select Case s
 

@@ -63,7 +63,7 @@ Public Class frmContact
     End Sub
     Private Sub VisitLink_Dalnono_website()
         Try
-            Process.Start("http://" + WebAdress.ToString())
+            Process.Start("http://" + WebAdress)
         Catch Ex As Exception
             ' The code that runs if a problem occurs should be 
             ' placed in this block. 

@@ -247,10 +247,10 @@ Public Class frmMain
             Dim length As Integer = 0
             Dim buffer As Byte() = New Byte(4095) {}     '4K buffer
 
-            length = inputStream.Read(buffer, 0, 4096)
+            length = inputStream.Read(buffer, 0, buffer.Length)
             While length <> 0
                 oStream.Write(buffer, 0, length)
-                length = inputStream.Read(buffer, 0, 4096)
+                length = inputStream.Read(buffer, 0, buffer.Length)
             End While
         End Using
     End Sub
@@ -619,7 +619,7 @@ Public Class frmMain
         If IO.File.Exists(cGlobal.ServerConfigurationFileName) Then
             ConfigDataStore = cXML_Serializer.XMLDeSerialize(Of cConfigData)(cGlobal.ServerConfigurationFileName)
         End If
-        _Data = CType(ConfigDataStore, cConfigData)
+        _Data = ConfigDataStore
 
         ' The dialog opens only on a terminal server or under a debugger.
         If cGlobal.IsRunningOnCitrixOrTS Or Debugger.IsAttached Then

@@ -480,7 +480,7 @@ Partial Public Class frmSplash
     Private Sub frmSplash_MouseDown(ByVal Sender As Object,
                             ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
 
-        _MouseButton = DirectCast(e.Button, MouseButtons)
+        _MouseButton = e.Button
         Update()
 
         With _CurrentPosition
@@ -634,7 +634,7 @@ Partial Public Class frmSplash
             Return
         End If
 
-        _CurrentCulture = DirectCast(ImageComboSprache.SelectedItem.DataBoundItem, RadComboDropDownCountryItem).Name.ToString
+        _CurrentCulture = DirectCast(ImageComboSprache.SelectedItem.DataBoundItem, RadComboDropDownCountryItem).Name
 
         ImageComboSprache.Tag = _CurrentCulture
 
