@@ -5,7 +5,7 @@ Imports SellaVia.Telerik.WinForms.LanguageSelector.My.Resources
 Public Class Common
 
     ''' <summary>
-    ''' Functias care returneaza poza corespunzatoare codului de tara
+    ''' Functia care returneaza poza corespunzatoare codului de tara
     ''' </summary>
     Public Shared Function GetImage(_Country As String) As Image
         If Not String.IsNullOrEmpty(_Country.ToUpper) Then

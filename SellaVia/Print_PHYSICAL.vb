@@ -7,19 +7,19 @@ Imports System.Runtime.InteropServices
 '************************************************************************
 '  Klasse Print_PHYSICAL
 '
-'  Problem W×hrend der Entwicklung des HDCTLog wurde festgestellt, daža
+'  Problem Während der Entwicklung des HDCTLog wurde festgestellt, daß
 '          die Druckeinstellungen auf dem Windows VISTA unterschiedlich
 '          zu denen unter XP waren. Das Papierformat auf A4 gesetzt und
-'          die Ausrichtun̈ auf horizontal. Die tatsÓchliche Drukfl©che
+'          die Ausrichtung auf horizontal. Die tatsächliche Drukfläche
 '          betrug aber nur 280,211 mm x 171,43 mm, aber innerhalb des
 '          HDCTLog betrug die breite statt 171,43 mm nur 160,313 mm (~ 11mm
 '          weniger als eingestellt).
-'          Ursache Microsoft hat bei VISTA die Au₧enr╓nder in die Druckfl©che
+'          Ursache Microsoft hat bei VISTA die Außenränder in die Druckfläche
 '          mit eingebunden.
 '
-'          Ziel     Mit dieser Klasse sollen die tahts©chlich abdruckbare
-'          Fl©che ermittelt werden, so da₧ in den Registrierkarten mittels
-'          der RTF-Funktionen die Breiten angegeben werden k÷nnen.
+'          Ziel     Mit dieser Klasse sollen die tahtsächlich abdruckbare
+'          Fläche ermittelt werden, so daß in den Registrierkarten mittels
+'          der RTF-Funktionen die Breiten angegeben werden können.
 '
 '  Historie
 '   13.04.2011 Erfassung Problem und Erstellen der Klasse

@@ -62,7 +62,7 @@ Public Class RecentFile_List
 
         m_mnuItemFileList(0) = New ToolStripSeparator
         MnuItem.DropDownItems.Insert(InsertItemIndex, m_mnuItemFileList(0))
-        ' Dummy-Eintr├ge Welcher zB. in einem Men├╝ erscheint
+        ' Dummy-Einträge Welcher zB. in einem Menü erscheint
 
         For ix = 1 To m_mnuItemFileList.GetUpperBound(0)
             ' All 15 items are created whatever MaxCount is; Load hides them, and only filled
@@ -118,7 +118,7 @@ Public Class RecentFile_List
         ' being added twice.
         If FileName = "" Then Exit Sub
         iLast = 0 ' Wenn Dieselbe Datei, dann an 1.verschieben von dieser Position
-        ' Dann gibt es Tatsachlich eine ├änderung
+        ' Dann gibt es Tatsachlich eine Änderung
         For i = 1 To m_MaxCount
             If m_FileList(i) <> "" Then
                 If FileName.ToUpper = m_FileList(i).ToUpper Then iLast = i

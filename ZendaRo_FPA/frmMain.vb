@@ -20,7 +20,7 @@ Public Class frmMain
     ''' </summary>
     Private Const _FileSystemWatcherFilter As String = "qgoppeltatra.tmp"
     ''' <summary>
-    ''' These names are also the embedded resource names after the "ZendaRo_FPA." prefix (577, 580).
+    ''' These names are also the embedded resource names after the "ZendaRo_FPA." prefix.
     ''' They are used again for deletion in OnClosing and KillMyworkingFiles.
     ''' </summary>
     Private Const _ExcelWorkBookName_x86 As String = "ZendaRo_Werte_32bit.xlsm"
@@ -260,7 +260,7 @@ Public Class frmMain
             Return False
         End If
 
-        ' Delete first: the write at 516 uses OpenOrCreate, so an older, longer copy would keep
+        ' Delete first: the write below uses OpenOrCreate, so an older, longer copy would keep
         ' its trailing bytes and fail the hash check.
         If File.Exists(OutputFilename) Then
             Try
@@ -287,7 +287,7 @@ Public Class frmMain
     ''' <summary>
     ''' Returns False only when Excel is not installed or its exe is not found. An unsupported or
     ''' unknown version shows a message but still returns True and sets the bitness. _VersionOffice
-    ''' is used only in the status text at 646.
+    ''' is used only in the status text of StartExcel_Proc.
     ''' </summary>
     Private Function InitializeInternalSettings() As Boolean
         Dim DEXL As New DetectExcel
