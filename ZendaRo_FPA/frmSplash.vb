@@ -525,7 +525,6 @@ Partial Public Class frmSplash
     End Sub
 
 
-    Private _img As Image
     ''' <summary>
     ''' Takes the region from a name like "en-GB" (characters 3 and 4 give "GB"); names starting
     ''' with "zh" use "CN". Other names need at least five characters; only the listed names reach
@@ -535,15 +534,13 @@ Partial Public Class frmSplash
 
         If Not Culture.StartsWith("zh") Then
 
-            _img = Common.GetImage(Culture.Substring(3, 2))
+            Return Common.GetImage(Culture.Substring(3, 2))
 
         Else
 
-            _img = Common.GetImage("CN")
+            Return Common.GetImage("CN")
 
         End If
-
-        Return _img
 
     End Function
 
@@ -562,7 +559,6 @@ Partial Public Class frmSplash
 
         Dim _allFiles As New List(Of String)
         Dim PathStack As New Stack(Of String)
-        Dim MyImage As Image = Nothing
         PathStack.Push(path)
         With PathStack
 
@@ -588,11 +584,10 @@ Partial Public Class frmSplash
                         If _UI_Languages.Contains(LangId) Then
 
                             _cult = New System.Globalization.CultureInfo(LangId)
-                            MyImage = AssignImage(LangId)
 
                             'Do not load everything into the control when initializing!
                             _ContentList.Add(New RadComboDropDownCountryItem With
-                                              {.Flag = MyImage,
+                                              {.Flag = AssignImage(LangId),
                                               .NativeName = $"{_cult.NativeName.Substring(0, 1).ToUpper}{_cult.NativeName.Substring(1, _cult.NativeName.Length - 1)}",
                                              .Name = _cult.Name})
 
