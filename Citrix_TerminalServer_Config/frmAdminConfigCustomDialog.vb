@@ -45,7 +45,7 @@ Public Class frmAdminConfigCustomDialog
 
     End Sub
     ''' <summary>
-    ''' Custom Contructor
+    ''' Custom Constructor
     ''' -Display a messagebox
     ''' 
     ''' </summary>

@@ -75,8 +75,8 @@ namespace SellaVia.Update
 
         /// <summary>
         /// Search for an update.
-        /// Depending on the progress the ProgessChanged event, or on completion the 
-        /// SearchComplete event will be fired.
+        /// Depending on the progress the ProgressChanged event, or on completion the 
+        /// SearchCompleted event will be fired.
         /// </summary>
         public IUpdateResult SearchUpdate( IProgramData data )
         {

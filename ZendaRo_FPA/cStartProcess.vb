@@ -280,8 +280,6 @@ Public Class cStartProcess
 
         End If
 
-        Dim addArgument As String = String.Empty
-
         Dim Splash As New frmSplash
 
         ' Die eigentlichen Aktionen werden im Hintergrund ausgeführt .....

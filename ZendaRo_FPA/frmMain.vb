@@ -35,7 +35,7 @@ Public Class frmMain
     ''' Raised from fsw_Created, which the watcher runs on the UI thread through its
     ''' SynchronizingObject.
     ''' </summary>
-    Private Sub ShowmainForm() Handles Me.ExcelWorkbookClosed
+    Private Sub ShowMainForm() Handles Me.ExcelWorkbookClosed
         Try
             Me.WindowState = FormWindowState.Normal
             Me.Focus()
@@ -483,7 +483,6 @@ Public Class frmMain
         Dim Finished As Boolean
 
         Dim RetryCount As Integer = 4
-        Dim txtBeenden As String = btnBeenden.Text
         Dim ExcelWorkBookName As String = String.Empty
         Select Case cGlobal.IsExcelx86
             Case True

@@ -162,7 +162,7 @@ namespace SellaVia.Update.WpfDialog.ViewModel
             }
         }
 
-        #region Ressource Bindings
+        #region Resource Bindings
 
         public string CancelDescription { get { return Properties.Resources.CancelDescription; } }
         public string UpdateDescription { get { return Properties.Resources.UpdateDescription; } }
@@ -279,7 +279,7 @@ namespace SellaVia.Update.WpfDialog.ViewModel
 
         #endregion
 
-        #region Evants
+        #region Events
 
         public event PropertyChangedEventHandler PropertyChanged;
 

@@ -6,7 +6,7 @@ namespace SellaVia.Update.WpfDialog.ViewModel
     /// </summary>
     class WarrantyWindowViewModel
     {
-        #region Ressource Bindings
+        #region Resource Bindings
 
         public string WarrantyWindowTitle { get { return Properties.Resources.WarrantyWindowTitle; } }
         public string WarrantyHeader { get { return Properties.Resources.WarrantyHeader; } }
