@@ -293,8 +293,7 @@ Partial Public Class frmSplash
         End With
 
         RemoveHandler ImageComboSprache.ItemDataBound, AddressOf RadDropDownList_ItemDataBound
-        ' Matches the two entries in _UI_Languages.
-        ImageComboSprache.DefaultItemsCountInDropDown = 2
+        ImageComboSprache.DefaultItemsCountInDropDown = _UI_Languages.Count
 
     End Sub
     ''' <summary>
